@@ -1,0 +1,105 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class DateInputControl
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl はコンポーネント一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.YearTextBox = New System.Windows.Forms.TextBox()
+        Me.YearLabel = New System.Windows.Forms.Label()
+        Me.MonthLabel = New System.Windows.Forms.Label()
+        Me.TxtMM = New System.Windows.Forms.TextBox()
+        Me.TxtDD = New System.Windows.Forms.TextBox()
+        Me.DayLabel = New System.Windows.Forms.Label()
+        Me.SuspendLayout()
+        '
+        'YearTextBox
+        '
+        Me.YearTextBox.Location = New System.Drawing.Point(0, 3)
+        Me.YearTextBox.MaxLength = 4
+        Me.YearTextBox.Name = "YearTextBox"
+        Me.YearTextBox.Size = New System.Drawing.Size(36, 19)
+        Me.YearTextBox.TabIndex = 14
+        '
+        'YearLabel
+        '
+        Me.YearLabel.Location = New System.Drawing.Point(40, 7)
+        Me.YearLabel.Name = "YearLabel"
+        Me.YearLabel.Size = New System.Drawing.Size(21, 16)
+        Me.YearLabel.TabIndex = 17
+        Me.YearLabel.Text = "年"
+        '
+        'MonthLabel
+        '
+        Me.MonthLabel.Location = New System.Drawing.Point(96, 7)
+        Me.MonthLabel.Name = "MonthLabel"
+        Me.MonthLabel.Size = New System.Drawing.Size(19, 16)
+        Me.MonthLabel.TabIndex = 18
+        Me.MonthLabel.Text = "月"
+        '
+        'TxtMM
+        '
+        Me.TxtMM.Location = New System.Drawing.Point(64, 3)
+        Me.TxtMM.MaxLength = 2
+        Me.TxtMM.Name = "TxtMM"
+        Me.TxtMM.Size = New System.Drawing.Size(28, 19)
+        Me.TxtMM.TabIndex = 15
+        '
+        'TxtDD
+        '
+        Me.TxtDD.Location = New System.Drawing.Point(120, 3)
+        Me.TxtDD.MaxLength = 2
+        Me.TxtDD.Name = "TxtDD"
+        Me.TxtDD.Size = New System.Drawing.Size(28, 19)
+        Me.TxtDD.TabIndex = 16
+        '
+        'DayLabel
+        '
+        Me.DayLabel.Location = New System.Drawing.Point(152, 7)
+        Me.DayLabel.Name = "DayLabel"
+        Me.DayLabel.Size = New System.Drawing.Size(17, 16)
+        Me.DayLabel.TabIndex = 19
+        Me.DayLabel.Text = "日"
+        '
+        'DateInputControl
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.YearTextBox)
+        Me.Controls.Add(Me.YearLabel)
+        Me.Controls.Add(Me.MonthLabel)
+        Me.Controls.Add(Me.TxtMM)
+        Me.Controls.Add(Me.TxtDD)
+        Me.Controls.Add(Me.DayLabel)
+        Me.Name = "DateInputControl"
+        Me.Size = New System.Drawing.Size(181, 28)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents YearLabel As System.Windows.Forms.Label
+    Friend WithEvents MonthLabel As System.Windows.Forms.Label
+    Friend WithEvents DayLabel As System.Windows.Forms.Label
+    Public WithEvents YearTextBox As System.Windows.Forms.TextBox
+    Public WithEvents TxtMM As System.Windows.Forms.TextBox
+    Public WithEvents TxtDD As System.Windows.Forms.TextBox
+
+End Class
