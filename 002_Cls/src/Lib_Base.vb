@@ -21,15 +21,14 @@ Partial Public Class Lib_Base
         Month = 2
         Day = 3
     End Enum
-    ' APIの定義（宣言）
-    Private Declare Function SetForegroundWindow Lib "user32.dll" _
-      (ByVal hWnd As IntPtr) As Boolean
-
-    Private Declare Function ShowWindowAsync Lib "user32.dll" _
-      (ByVal hWnd As IntPtr, ByVal nCmdShow As Int32) As Boolean
-    Private Declare Function IsIconic Lib "user32.dll" _
-      (ByVal hWnd As IntPtr) As Boolean
-
+    ''' <summary>
+    ''' Modes of Sub_LB_Txt_KeyPress, chosen by CmpTextBox.InputCheckValue.
+    ''' </summary>
+    Public Enum grKeyPress
+        KEY_PRESS_HALF_ASCII = 0        '半角英数字のみ
+        KEY_PRESS_NUM = 1               '数値のみ
+        KEY_PRESS_ALL_STR = 5           '全角可、半角記号不可
+    End Enum
     ''' <summary>指定されたウィンドウをアクティブにする</summary>
     ''' <param name="hWnd">目的のプロセスのメインウィンドウハンドル</param>
     Public Shared Sub Sub_LB_WakeupWindow(ByVal hWnd As IntPtr)

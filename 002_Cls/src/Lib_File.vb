@@ -29,21 +29,6 @@ Public Class Lib_File
 
 #Region "PrivateProfileファイル　取得処理"
 
-    ''' <summary>
-    ''' nSize is the buffer size in characters; the API cuts longer values to fit and returns the
-    ''' count copied.
-    ''' </summary>
-    Private Declare Auto Function GetPrivateProfileString Lib "kernel32" (<MarshalAs(UnmanagedType.LPWStr)> ByVal lpApplicationName As String,
-    <MarshalAs(UnmanagedType.LPWStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpDefault As String,
-    <MarshalAs(UnmanagedType.LPWStr)> ByVal lpReturnedString As StringBuilder, ByVal nSize As UInteger,
-    <MarshalAs(UnmanagedType.LPWStr)> ByVal lpFileName As String) As UInteger
-
-    ''' <summary>
-    ''' Returns nonzero on success; the wrapper below turns that into its Boolean result.
-    ''' </summary>
-    Private Declare Auto Function WritePrivateProfileString Lib "kernel32" (
-     <MarshalAs(UnmanagedType.LPWStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpKeyName As String,
-     <MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpFileName As String) As UInteger
 #End Region
 
 #Region "アプリケーションバージョンファンクション"

@@ -1,4 +1,4 @@
-Public Class DateInputControl
+Public Class CtlYMD
     '***************************************************************
     '　機能　：　日付コントロール(年月日)
     '***************************************************************
@@ -33,7 +33,7 @@ Public Class DateInputControl
         DayLabel.Text = My.Resources.Lbl_Day
     End Sub
 #Region "KeyPress"
-    Private Sub TxtYYYY_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles YearTextBox.KeyPress
+    Private Sub TxtYYYY_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtYYYY.KeyPress
         Try
             If e.KeyChar = Chr(13) Then
                 ' Enter moves focus along the tab order, year (14), month (15), day (16).
@@ -42,7 +42,7 @@ Public Class DateInputControl
                 Exit Sub
             Else
                 ' The 4 here and the 2 for month and day match each box's MaxLength.
-                prLib_Base.Fnc_LB_NumInputPress(Me.YearTextBox, e, 4)
+                prLib_Base.Fnc_LB_NumInputPress(Me.TxtYYYY, e, 4)
             End If
 
         Catch ex As Exception
@@ -88,18 +88,18 @@ Public Class DateInputControl
     End Sub
 
 #Region "LostFocus"
-    Private Sub TxtYYYY_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles YearTextBox.LostFocus
+    Private Sub TxtYYYY_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtYYYY.LostFocus
         Try
             ' With InputEscapeAllZero an empty field stays blank; otherwise it becomes all zeros
             ' before padding.
-            If YearTextBox.Text = "" And Me.InputEscapeAllZero = True Then
+            If TxtYYYY.Text = "" And Me.InputEscapeAllZero = True Then
                 Exit Sub
-            ElseIf YearTextBox.Text = "" Then
-                YearTextBox.Text = "0000"
+            ElseIf TxtYYYY.Text = "" Then
+                TxtYYYY.Text = "0000"
             End If
             ' Pads to four digits, e.g. "25" becomes "0025"; text CInt cannot convert throws, is
             ' only logged, and stays as typed.
-            YearTextBox.Text = Format(CInt(YearTextBox.Text), "0000")
+            TxtYYYY.Text = Format(CInt(TxtYYYY.Text), "0000")
         Catch ex As Exception
             prLib_Base.Sub_LF_LogOutPut(ex, "")
         End Try

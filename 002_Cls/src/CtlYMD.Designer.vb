@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class DateInputControl
+Partial Class CtlYMD
     Inherits System.Windows.Forms.UserControl
 
     'UserControl はコンポーネント一覧をクリーンアップするために dispose をオーバーライドします。
@@ -22,7 +22,7 @@ Partial Class DateInputControl
     'コード エディタを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.YearTextBox = New System.Windows.Forms.TextBox()
+        Me.TxtYYYY = New System.Windows.Forms.TextBox()
         Me.YearLabel = New System.Windows.Forms.Label()
         Me.MonthLabel = New System.Windows.Forms.Label()
         Me.TxtMM = New System.Windows.Forms.TextBox()
@@ -30,13 +30,13 @@ Partial Class DateInputControl
         Me.DayLabel = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
-        'YearTextBox
+        'TxtYYYY
         '
-        Me.YearTextBox.Location = New System.Drawing.Point(0, 3)
-        Me.YearTextBox.MaxLength = 4
-        Me.YearTextBox.Name = "YearTextBox"
-        Me.YearTextBox.Size = New System.Drawing.Size(36, 19)
-        Me.YearTextBox.TabIndex = 14
+        Me.TxtYYYY.Location = New System.Drawing.Point(0, 3)
+        Me.TxtYYYY.MaxLength = 4
+        Me.TxtYYYY.Name = "TxtYYYY"
+        Me.TxtYYYY.Size = New System.Drawing.Size(36, 19)
+        Me.TxtYYYY.TabIndex = 14
         '
         'YearLabel
         '
@@ -78,17 +78,17 @@ Partial Class DateInputControl
         Me.DayLabel.TabIndex = 19
         Me.DayLabel.Text = "日"
         '
-        'DateInputControl
+        'CtlYMD
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.Controls.Add(Me.YearTextBox)
+        Me.Controls.Add(Me.TxtYYYY)
         Me.Controls.Add(Me.YearLabel)
         Me.Controls.Add(Me.MonthLabel)
         Me.Controls.Add(Me.TxtMM)
         Me.Controls.Add(Me.TxtDD)
         Me.Controls.Add(Me.DayLabel)
-        Me.Name = "DateInputControl"
+        Me.Name = "CtlYMD"
         Me.Size = New System.Drawing.Size(181, 28)
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -98,7 +98,7 @@ Partial Class DateInputControl
     Friend WithEvents YearLabel As System.Windows.Forms.Label
     Friend WithEvents MonthLabel As System.Windows.Forms.Label
     Friend WithEvents DayLabel As System.Windows.Forms.Label
-    Public WithEvents YearTextBox As System.Windows.Forms.TextBox
+    Public WithEvents TxtYYYY As System.Windows.Forms.TextBox
     Public WithEvents TxtMM As System.Windows.Forms.TextBox
     Public WithEvents TxtDD As System.Windows.Forms.TextBox
 

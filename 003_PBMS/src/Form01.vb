@@ -1,0 +1,127 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' メイン画面: opens each screen with the program's Lib_PBMS, lists the due deposits on start when
+''' Popup is ON, sets the database password and optimises the database.
+''' </summary>
+Public Class Form01
+
+#Region "変数"
+    Private prLib_PBMS As Lib_PBMS
+
+    ''' <summary>Pbms.ini の Password (ON/OFF)</summary>
+    Public Property PpStrPasswordFlg As String = ""
+
+    ''' <summary>Pbms.ini の Popup (ON/OFF)</summary>
+    Public Property PpStrPopUpFlg As String = ""
+
+    Friend Sub frLib_DB(ByVal objValue As Lib_PBMS)
+        prLib_PBMS = objValue
+    End Sub
+#End Region
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    '#####################################################################
+    '機能：満期データがあれば満期モードの検索画面を表示する
+    '#####################################################################
+    Private Sub Form01_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+        Dim dr As OleDbDataReader = Nothing
+        Try
+            If Not Mdl_Main.grCStrChekOn.Equals(PpStrPopUpFlg) Then Exit Sub
+
+            Dim objData() As Cls.Lib_DB.grObjValue1 = Nothing
+            Dim intCnt As Integer = 0
+            dr = prLib_PBMS.Fnc_LD_Select(New S_DatPassBook().Fnc_SQLGetDatPassBook())
+            While dr.Read()
+                ReDim Preserve objData(intCnt)
+                objData(intCnt).StrData01 = prLib_PBMS.Fnc_LD_NullToStrSQL(dr("SHIMEI"))
+                objData(intCnt).StrData02 = prLib_PBMS.Fnc_LD_NullToStrSQL(dr("GINKO"))
+                objData(intCnt).StrData03 = prLib_PBMS.Fnc_LD_NullToStrSQL(dr("YOKINYMD"))
+                objData(intCnt).StrData04 = prLib_PBMS.Fnc_LD_NullToStrSQL(dr("BIKOU"))
+                intCnt += 1
+            End While
+            dr.Close()
+            If objData Is Nothing Then Exit Sub
+
+            Using objForm04 As New Form04
+                objForm04.frLib_DB(prLib_PBMS)
+                objForm04.PpStrFormModeFlg = Lib_PBMS.grcStrFormMankiFlg
+                objForm04.PpObjInputData = objData
+                objForm04.ShowDialog()
+            End Using
+        Catch ex As Exception
+            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
+        End Try
+    End Sub
+
+#Region "画面表示"
+    Private Sub Btn_Enter01_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter01.Click
+        Try
+            Using objForm As New Form03
+                objForm.frLib_DB(prLib_PBMS)
+                objForm.ShowDialog()
+            End Using
+        Catch ex As Exception
+            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        End Try
+    End Sub
+
+    Private Sub Btn_Enter02_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter02.Click
+        Try
+            Using objForm As New Form05
+                objForm.frLib_DB(prLib_PBMS)
+                objForm.ShowDialog()
+            End Using
+        Catch ex As Exception
+            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        End Try
+    End Sub
+
+    Private Sub Btn_Enter03_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter03.Click
+        Try
+            Using objForm As New Form06
+                objForm.frLib_DB(prLib_PBMS)
+                objForm.ShowDialog()
+            End Using
+        Catch ex As Exception
+            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        End Try
+    End Sub
+
+    Private Sub Btn_Enter04_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter04.Click
+        Try
+            Using objForm As New Form07
+                objForm.frLib_DB(prLib_PBMS)
+                objForm.ShowDialog()
+            End Using
+        Catch ex As Exception
+            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        End Try
+    End Sub
+#End Region
+
+    '#####################################################################
+    '機能：パスワード設定 (新規パスワードを２回入力し、次回起動から入力を求める)
+    '#####################################################################
+    Private Sub Btn_Enter05_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter05.Click
+        Try
+            Using objForm As New Form02
+                objForm.PpLib_DB = prLib_PBMS
+                objForm.PpInputChekFlg = 1
+                objForm.ShowDialog()
+                If objForm.PpErrFlg = 0 Then
+                    prLib_PBMS.Fnc_LF_WritePrivateProfileString("DB", "Password", Mdl_Main.grCStrChekOn, prLib_PBMS.Fnc_LF_GetAppDataPath(False) & Mdl_Main.grCIniName)
+                    PpStrPasswordFlg = Mdl_Main.grCStrChekOn
+                End If
+            End Using
+        Catch ex As Exception
+            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        End Try
+    End Sub
+
+End Class
