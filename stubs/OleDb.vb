@@ -67,6 +67,21 @@ Namespace System.Data.OleDb
             End Using
         End Function
 
+        ''' <summary>Opens the source (its file and password checked as by Open) and writes a compacted
+        ''' copy to pStrDestPath, which must not exist; returns the source's password.</summary>
+        Friend Shared Function CompactInto(ByVal pStrSourceConnection As String, ByVal pStrDestPath As String) As String
+            Dim strDest As String = If(Path.DirectorySeparatorChar = "/"c, pStrDestPath.Replace("\"c, "/"c), pStrDestPath)
+            If File.Exists(strDest) Then Throw New InvalidOperationException("Database '" & strDest & "' already exists.")
+            Using objSource As New OleDbConnection(pStrSourceConnection)
+                objSource.Open()
+                Using objCmd As New SqliteCommand("VACUUM INTO @dest", objSource.prSqlite)
+                    objCmd.Parameters.AddWithValue("@dest", strDest)
+                    objCmd.ExecuteNonQuery()
+                End Using
+                Return objSource.DatabasePassword()
+            End Using
+        End Function
+
         ''' <summary>ALTER DATABASE PASSWORD: the old password must be the file's own (NULL for none).</summary>
         Friend Sub ChangePassword(ByVal pStrNew As String, ByVal pStrOld As String)
             If DatabasePassword() <> pStrOld Then Throw New InvalidOperationException("Not a valid password.")

@@ -330,7 +330,7 @@ Public Class Form05
 
             End Select
 
-            Call Sub_GetDgvData(prLib_PBMS.Fnc_LD_SQLSelectFeeldAll(prDbName(Me.Cbo_Disp01.SelectedIndex).StrData04, StrWhere, ""))
+            Call Sub_GetDgvData(prLib_PBMS.Fnc_LD_SQLSelectFeeldAll(prDbName(CInt(Me.Cbo_Disp01.Text) - 1).StrData04, StrWhere, ""))
 
 
         Catch ex As Exception
@@ -531,7 +531,7 @@ Public Class Form05
     Private Sub Cbo_Disp01_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_Disp01.SelectedIndexChanged
 
         Try
-            Me.Txt_Disp01.Text = prDbName(Me.Cbo_Disp01.SelectedIndex).StrData02
+            Me.Txt_Disp01.Text = prDbName(CInt(Me.Cbo_Disp01.Text) - 1).StrData02
             Call setDgvList()
 
         Catch ex As Exception

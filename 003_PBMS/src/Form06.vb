@@ -163,7 +163,7 @@ Public Class Form06
             'データ取得数が0以外の場合空行を作成する
             If intCnt <> 0 Then
 
-                For intCnt = 0 To 7 - intCnt
+                For intCnt = intCnt + 1 To CprPageMax
 
                     ' Each padding row is built and executed as its own INSERT statement.
                     strSQL = String.Empty

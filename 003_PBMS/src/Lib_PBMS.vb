@@ -59,7 +59,7 @@ Public Class Lib_PBMS
     ''' and the first hit's StrData01 goes into the combo box. Errors are logged, not raised.
     ''' </summary>
     Public Sub Sub_LB_GetSerchData(ByRef pObjInputText As TextBox, _
-                                   ByRef pObjInputCbox As CmpComboBox, _
+                                   ByRef pObjInputCbox As ComboBox, _
                                    ByRef pObjForm As Form04, _
                                    ByVal pObjData As Cls.Lib_DB.grObjValue1())
         Try

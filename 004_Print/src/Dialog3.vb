@@ -20,7 +20,7 @@ Public Class Dialog3
     '　引数：(I)
     '-------------------------------------------------------------------------------
     Private Sub Dialog3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim objDataReader_ As OleDb.OleDbDataReader = Nothing
+        Dim objDataReader_ As Object = Nothing
 
         Try
             Dim dataSet11 As New DataSet1
@@ -50,9 +50,9 @@ Public Class Dialog3
                 dataSet1.DataTable1.KOUZABANGOColumn.DefaultValue = prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("KOUZABANGO"))
                 If Not prLib_DB.Fnc_LB_IsNull(objDataReader_("YOKINYMD")) Then
                     ' The date is rebuilt from its year, month and day parts joined with "/".
-                    dataSet1.DataTable1.YOKINYMDColumn.DefaultValue = prLib_DB.Fnc_LB_GetYMD(prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("YOKINYMD")), grDatePara.Type_Year) & "/" &
-                                                                      prLib_DB.Fnc_LB_GetYMD(prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("YOKINYMD")), grDatePara.Type_Month) & "/" &
-                                                                      prLib_DB.Fnc_LB_GetYMD(prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("YOKINYMD")), grDatePara.Type_Day)
+                    dataSet1.DataTable1.YOKINYMDColumn.DefaultValue = prLib_DB.Fnc_LB_GetYMD(prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("YOKINYMD")), grDatePara.Year) & "/" &
+                                                                      prLib_DB.Fnc_LB_GetYMD(prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("YOKINYMD")), grDatePara.Month) & "/" &
+                                                                      prLib_DB.Fnc_LB_GetYMD(prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("YOKINYMD")), grDatePara.Day)
                 Else
                     dataSet1.DataTable1.YOKINYMDColumn.DefaultValue = prLib_DB.Fnc_LD_NullToStrSQL(objDataReader_("YOKINYMD"))
                 End If
