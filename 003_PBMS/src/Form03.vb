@@ -187,7 +187,7 @@ Public Class Form03
                     ''入力チェック
                     If Sub_InputChek() Then
                         ''確認メッセージ
-                        If Not MsgBoxResult.No.Equals(prLib_PBMS.Fnc_LM_Message("PMQ003")) Then
+                        If Not MsgBoxResult.No = prLib_PBMS.Fnc_LM_Message("PMQ003") Then
                             ''OK
                             Call Sub_SetInsUpd() ''登録・修正処理実行
 
@@ -248,8 +248,6 @@ Public Class Form03
                         strSQL = objCls_PassBook.Fnc_SQLUpdate(objTbl_PassBookNo, objTbl_PassBook)
                         prLib_PBMS.Fnc_LD_Update(prLib_PBMS.PpObjDbConnPara, strSQL)
 
-                    Next
-
                     ''******************************************　金利のみの更新　****************************
                     Dim objCls_Kinri As New S_DatKinri
                     Dim objTbl_KinriInsUpd As New T_DatKinri
@@ -258,7 +256,7 @@ Public Class Form03
                     strSQL = String.Empty
                     objTbl_KinriInsUpd.SAKUJYOFLG = "1"
                     With DataGridView1
-                        objDataRow = DataGridView1.Rows(.RowCount - 1)
+                        objDataRow = DataGridView1.Rows(intRow(intCnt))
                         objTbl_KinriWhere.GINKOID = objDataRow.Cells(2).Tag.ToString
                         objTbl_KinriWhere.YYYYMMDD = objDataRow.Cells(6).Value.ToString
                         objTbl_KinriWhere.KOUZAID = objDataRow.Cells(3).Tag.ToString
@@ -273,6 +271,7 @@ Public Class Form03
                     strSQL = objCls_Kinri.Fnc_SQLUpdate(objTbl_KinriInsUpd, objTbl_KinriWhere)
                     prLib_PBMS.Fnc_LD_Update(prLib_PBMS.PpObjDbConnPara, strSQL)
                     ''*********************************************************************************************************
+                    Next
 
                     strSQL = prStrTempSQL
                     ' The grid is then reloaded with the last search SQL, or left unchanged if no
@@ -394,7 +393,7 @@ Public Class Form03
 
         Dim objDataRow As DataGridViewRow
         With DataGridView1
-            objDataRow = DataGridView1.Rows(.RowCount - 1)
+            objDataRow = DataGridView1.Rows(prLib_PBMS.Fnc_LB_DgvSelectIndex(DataGridView1, 0)(0))
             objTbl_KinriWhere.GINKOID = objDataRow.Cells(2).Tag.ToString
             objTbl_KinriWhere.YYYYMMDD = objDataRow.Cells(6).Value.ToString
             objTbl_KinriWhere.KOUZAID = objDataRow.Cells(3).Tag.ToString

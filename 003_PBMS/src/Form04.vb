@@ -110,9 +110,9 @@ Public Class Form04
                     If prStrInputParam = "？" Then
                         For cnt = 0 To UBound(prObjInputData)
                             .Rows.Add(prObjInputData(cnt).StrData02)
-                            ' The Tag holds the text that the double-click returns through
+                            ' The Tag holds the code that the double-click returns through
                             ' OutputParam.
-                            .Item(0, DataGridView1.Rows.Count - 1).Tag = prObjInputData(cnt).StrData02
+                            .Item(0, DataGridView1.Rows.Count - 1).Tag = prObjInputData(cnt).StrData01
                         Next
                     Else
                         For cnt = 0 To UBound(prObjInputData)
@@ -120,7 +120,7 @@ Public Class Form04
                             ' listed.
                             If InStr(prObjInputData(cnt).StrData02, prStrInputParam) <> 0 Then
                                 .Rows.Add(prObjInputData(cnt).StrData02)
-                                .Item(0, DataGridView1.Rows.Count - 1).Tag = prObjInputData(cnt).StrData02
+                                .Item(0, DataGridView1.Rows.Count - 1).Tag = prObjInputData(cnt).StrData01
                             End If
                         Next
                     End If

@@ -50,21 +50,20 @@ Public Class S_DatPassBook
         Dim tmpSQL As String
         With pT_DatPassBook_S
             ' Each filter is added only when Fnc_LB_IsNull reports the value as set, so an unset
-            ' field leaves that column unfiltered. ToString is called on the field first, so the
-            ' caller must assign a string to each field, even an empty one.
-            If Not (Lib_DB.Fnc_LB_IsNull(.SHIMEIID.ToString)) Then
+            ' or empty field leaves that column unfiltered.
+            If Not (Lib_DB.Fnc_LB_IsNull(.SHIMEIID)) Then
                 strSQL &= " AND    SHIMEIID   = " & Lib_DB.Fnc_LD_IsNull_SQL(.SHIMEIID)
             End If
-            If Not (Lib_DB.Fnc_LB_IsNull(.GINKOID.ToString)) Then
+            If Not (Lib_DB.Fnc_LB_IsNull(.GINKOID)) Then
                 strSQL &= " AND    GINKOID    = " & Lib_DB.Fnc_LD_IsNull_SQL(.GINKOID)
             End If
-            If Not (Lib_DB.Fnc_LB_IsNull(.KOUZAID.ToString)) Then
+            If Not (Lib_DB.Fnc_LB_IsNull(.KOUZAID)) Then
                 strSQL &= " AND    KOUZAID    = " & Lib_DB.Fnc_LD_IsNull_SQL(.KOUZAID)
             End If
-            If Not (Lib_DB.Fnc_LB_IsNull(.YOKINID.ToString)) Then
+            If Not (Lib_DB.Fnc_LB_IsNull(.YOKINID)) Then
                 strSQL &= " AND    YOKINID    = " & Lib_DB.Fnc_LD_IsNull_SQL(.YOKINID)
             End If
-            If Not (Lib_DB.Fnc_LB_IsNull(.KOUZABANGO.ToString)) Then
+            If Not (Lib_DB.Fnc_LB_IsNull(.KOUZABANGO)) Then
                 strSQL &= " AND    KOUZABANGO = " & Lib_DB.Fnc_LD_IsNull_SQL(.KOUZABANGO)
             End If
             ' The date filters narrow step by step. Each deeper level replaces the earlier
@@ -85,13 +84,13 @@ Public Class S_DatPassBook
                 End If
                 strSQL &= tmpSQL
             End If
-            If Not (Lib_DB.Fnc_LB_IsNull(.RIRITU.ToString)) Then
+            If Not (Lib_DB.Fnc_LB_IsNull(.RIRITU)) Then
                 strSQL &= " AND    RIRITU     = " & Lib_DB.Fnc_LD_IsNull_SQL(.RIRITU)
             End If
-            If Not (Lib_DB.Fnc_LB_IsNull(.FUKURIID.ToString)) Then
+            If Not (Lib_DB.Fnc_LB_IsNull(.FUKURIID)) Then
                 strSQL &= " AND    FUKURIID   = " & Lib_DB.Fnc_LD_IsNull_SQL(.FUKURIID)
             End If
-            If Not (Lib_DB.Fnc_LB_IsNull(.YOKINGAKU.ToString)) Then
+            If Not (Lib_DB.Fnc_LB_IsNull(.YOKINGAKU)) Then
                 ' Thousands separators are removed so that an amount typed as "1,000" is compared
                 ' as "1000".
                 strSQL &= " AND    YOKINGAKU  = " & Lib_DB.Fnc_LD_IsNull_SQL(Replace(.YOKINGAKU, ",", ""))
