@@ -1,7 +1,6 @@
 ''' <summary>
 ''' Text box whose keys are filtered by Lib_Base.Sub_LB_Txt_KeyPress in the mode InputCheckValue
-''' names (Lib_Base.grKeyPress), against its own text. Its Tag starts empty, which lets
-''' Lib_PBMS.Sub_LB_GetSerchData open the name search.
+''' names (Lib_Base.grKeyPress), against its own text.
 ''' </summary>
 Public Class CmpTextBox
     Inherits TextBox
@@ -14,7 +13,6 @@ Public Class CmpTextBox
     Public Sub New(ByVal container As System.ComponentModel.IContainer)
         MyBase.New()
         container.Add(Me)
-        Me.Tag = ""
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)

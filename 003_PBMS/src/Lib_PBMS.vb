@@ -67,14 +67,10 @@ Public Class Lib_PBMS
             ' StrConv with vbWide turns a narrow "?" into the wide one, so either form starts the
             ' search.
             If InStr(StrConv(pObjInputText.Text, vbWide), "？") Then
-                ' A Tag of Nothing stops the search outright. A set Tag stops it unless
-                ' Fnc_LB_IsNull accepts it.
-                If pObjInputText.Tag Is Nothing Then
+                ' A Tag that is set ("1" while the search form is open) stops the search; Nothing
+                ' or an empty Tag lets it run.
+                If Not Fnc_LB_IsNull(pObjInputText.Tag) Then
                     Exit Sub
-                Else
-                    If Not Fnc_LB_IsNull(pObjInputText.Tag.ToString()) Then
-                        Exit Sub
-                    End If
                 End If
 
                 pObjForm.PpStrInputParam = pObjInputText.Text
