@@ -19,6 +19,7 @@ Partial Class Form01
         Me.Btn_Enter03 = New System.Windows.Forms.Button()
         Me.Btn_Enter04 = New System.Windows.Forms.Button()
         Me.Btn_Enter05 = New System.Windows.Forms.Button()
+        Me.Btn_Enter06 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'Btn_Enter01
@@ -61,6 +62,14 @@ Partial Class Form01
         Me.Btn_Enter05.TabIndex = 4
         Me.Btn_Enter05.Text = "パスワード設定"
         '
+        'Btn_Enter06
+        '
+        Me.Btn_Enter06.Location = New System.Drawing.Point(20, 220)
+        Me.Btn_Enter06.Name = "Btn_Enter06"
+        Me.Btn_Enter06.Size = New System.Drawing.Size(200, 32)
+        Me.Btn_Enter06.TabIndex = 5
+        Me.Btn_Enter06.Text = "データベース最適化"
+        '
         'Form01
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -71,6 +80,7 @@ Partial Class Form01
         Me.Controls.Add(Me.Btn_Enter03)
         Me.Controls.Add(Me.Btn_Enter04)
         Me.Controls.Add(Me.Btn_Enter05)
+        Me.Controls.Add(Me.Btn_Enter06)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
         Me.Name = "Form01"
@@ -84,4 +94,5 @@ Partial Class Form01
     Friend WithEvents Btn_Enter03 As System.Windows.Forms.Button
     Friend WithEvents Btn_Enter04 As System.Windows.Forms.Button
     Friend WithEvents Btn_Enter05 As System.Windows.Forms.Button
+    Friend WithEvents Btn_Enter06 As System.Windows.Forms.Button
 End Class

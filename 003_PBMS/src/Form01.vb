@@ -124,4 +124,31 @@ Public Class Form01
         End Try
     End Sub
 
+    '#####################################################################
+    '機能：データベースの最適化 (削除済みの行を除いて仮テーブルへ移し、DbOptimaiz.exe で圧縮して戻す)
+    '#####################################################################
+    Private Sub Btn_Enter06_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter06.Click
+        Try
+            If prLib_PBMS.Fnc_LM_Message("PMQ002") <> MsgBoxResult.Yes Then Exit Sub
+            If Not Fnc_DbOptimiz_Step(False) Then Exit Sub
+            prLib_PBMS.Fnc_LD_DbOptimiz(prLib_PBMS.PpObjDbConnPara)
+            Fnc_DbOptimiz_Step(True)
+        Catch ex As Exception
+            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>Sub_DbOptimiz_Delete (flag 0) or Sub_DbOptimiz_Insert on one command, in one transaction.</summary>
+    Private Function Fnc_DbOptimiz_Step(ByVal pBlnInsert As Boolean) As Boolean
+        Dim objCmd As OleDbCommand = prLib_PBMS.PpObjDbConnPara.OleConn.CreateCommand()
+        objCmd.Transaction = prLib_PBMS.PpObjDbConnPara.OleConn.BeginTransaction()
+        If pBlnInsert Then
+            Fnc_DbOptimiz_Step = prLib_PBMS.Sub_DbOptimiz_Insert(objCmd)
+        Else
+            Fnc_DbOptimiz_Step = prLib_PBMS.Sub_DbOptimiz_Delete(objCmd, 0)
+        End If
+        If Fnc_DbOptimiz_Step Then objCmd.Transaction.Commit() Else objCmd.Transaction.Rollback()
+        objCmd.Dispose()
+    End Function
+
 End Class

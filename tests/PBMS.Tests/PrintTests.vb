@@ -110,13 +110,6 @@ Public Class PrintTests
         Assert.Equal({"E012"}, prLib.Shown)
     End Sub
 
-    Private Shared Function RunExe(ByVal strExe As String, ByVal strArgs As String) As Integer
-        Using objProcess As Process = Process.Start(New ProcessStartInfo(Path.Combine(BinDir, strExe), strArgs) With {.UseShellExecute = False})
-            objProcess.WaitForExit()
-            Return objProcess.ExitCode
-        End Using
-    End Function
-
     <Fact>
     Public Sub PrintExeRefusesMissingOrBadArgument()
         Dim strLog As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ERR_LOG.txt")

@@ -66,6 +66,14 @@ Public MustInherit Class TestBase
         Return Convert.ToString(Sql(pStrSql)(0)(0))
     End Function
 
+    ''' <summary>Runs one of the built programs and returns its exit code.</summary>
+    Protected Shared Function RunExe(ByVal strExe As String, ByVal strArgs As String) As Integer
+        Using objProcess As Process = Process.Start(New ProcessStartInfo(Path.Combine(BinDir, strExe), strArgs) With {.UseShellExecute = False})
+            objProcess.WaitForExit()
+            Return objProcess.ExitCode
+        End Using
+    End Function
+
     ''' <summary>A Lib_PBMS connected to the test database.</summary>
     Protected Shared Function Connected(Optional ByVal pStrPassword As String = Nothing) As TestLib
         Dim objLib As New TestLib
