@@ -114,7 +114,7 @@ Public Class Form02
                 ' prErrFlg starts at 1 and becomes 0 only here, after a successful connection, so
                 ' PpErrFlg tells whether login worked.
                 Me.prErrFlg = 0
-                MyBase.Dispose()
+                Me.Close()
             Else
                 Return
             End If

@@ -84,7 +84,7 @@ Public Class StartTests
         Using Recorder(Function(f)
                            If TypeOf f Is Form02 Then
                                TypeAndEnter(DirectCast(f, Form02), "Pass02")
-                               blnStillOpen = Not f.IsDisposed
+                               blnStillOpen = f.Visible
                                TypeAndEnter(DirectCast(f, Form02), "Pass01")
                                Return True
                            End If
