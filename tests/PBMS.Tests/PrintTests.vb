@@ -57,6 +57,13 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub TypedNameFindsTheHolderCode()
+        prForm.Txt_Disp01.Text = "鈴木"
+        Handler(prForm, "Txt_Disp01_LostFocus")
+        Assert.Equal("0002", prForm.Cbo_Disp01.Text)
+    End Sub
+
+    <Fact>
     Public Sub PreviewShowsWhatForm06Wrote()
         prForm.Chk_Disp02.Checked = True
         prForm.Chk_Disp03.Checked = True
