@@ -61,46 +61,37 @@ Public Class Form01
 
 #Region "画面表示"
     Private Sub Btn_Enter01_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter01.Click
-        Try
-            Using objForm As New Form03
-                objForm.frLib_DB(prLib_PBMS)
-                objForm.ShowDialog()
-            End Using
-        Catch ex As Exception
-            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
-        End Try
+        Dim objForm As New Form03
+        objForm.frLib_DB(prLib_PBMS)
+        Sub_ShowForm(objForm)
     End Sub
 
     Private Sub Btn_Enter02_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter02.Click
-        Try
-            Using objForm As New Form05
-                objForm.frLib_DB(prLib_PBMS)
-                objForm.ShowDialog()
-            End Using
-        Catch ex As Exception
-            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
-        End Try
+        Dim objForm As New Form05
+        objForm.frLib_DB(prLib_PBMS)
+        Sub_ShowForm(objForm)
     End Sub
 
     Private Sub Btn_Enter03_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter03.Click
-        Try
-            Using objForm As New Form06
-                objForm.frLib_DB(prLib_PBMS)
-                objForm.ShowDialog()
-            End Using
-        Catch ex As Exception
-            prLib_PBMS.Sub_LF_LogOutPut(ex, "")
-        End Try
+        Dim objForm As New Form06
+        objForm.frLib_DB(prLib_PBMS)
+        Sub_ShowForm(objForm)
     End Sub
 
     Private Sub Btn_Enter04_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Enter04.Click
+        Dim objForm As New Form07
+        objForm.frLib_DB(prLib_PBMS)
+        Sub_ShowForm(objForm)
+    End Sub
+
+    ''' <summary>Shows a screen modally, then disposes it; errors are logged.</summary>
+    Private Sub Sub_ShowForm(ByVal objForm As Form)
         Try
-            Using objForm As New Form07
-                objForm.frLib_DB(prLib_PBMS)
-                objForm.ShowDialog()
-            End Using
+            objForm.ShowDialog()
         Catch ex As Exception
             prLib_PBMS.Sub_LF_LogOutPut(ex, "")
+        Finally
+            objForm.Dispose()
         End Try
     End Sub
 #End Region
