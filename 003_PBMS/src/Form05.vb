@@ -436,7 +436,7 @@ Public Class Form05
     ''' <remarks>
     ''' </remarks>
     ''' ------------------------------------------------------
-    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentDoubleClick
+    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
 
         ' URLs open only in register and update modes. There the check column is hidden and
         ' Cells(5) is the same field Sub_GetGrvToInputBox puts in the URL box.

@@ -6,14 +6,15 @@ Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' Each test gets a fresh application data folder (XDG_CONFIG_HOME in a temporary folder) holding
-''' PBMS\Bankdat.mdb made from the shipped schema; the built programs' folder is put on PATH and MONO_PATH.
+''' PBMS\Bankdat.mdb made from the shipped schema; the tests run in the built programs' folder.
 ''' </summary>
 Public MustInherit Class TestBase
 
     Shared Sub New()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "pbms-tests-" & Process.GetCurrentProcess().Id))
-        Environment.SetEnvironmentVariable("PATH", BinDir & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
-        ' Print.exe and DbOptimaiz.exe are started as "bin\X.exe": Mono finds their libraries through MONO_PATH.
+        ' As the README starts PBMS: in its own folder (where IEXPLORE.EXE is found), and with MONO_PATH
+        ' for Print.exe and DbOptimaiz.exe, which it starts as "bin\X.exe".
+        Environment.CurrentDirectory = BinDir
         Environment.SetEnvironmentVariable("MONO_PATH", BinDir)
     End Sub
 
