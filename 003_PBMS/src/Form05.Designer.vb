@@ -173,7 +173,6 @@ Partial Class Form05
         '
         'Txt_Disp05
         '
-        Me.Txt_Disp05.Enabled = False
         Me.Txt_Disp05.Font = New System.Drawing.Font("MS UI Gothic", 10.0!)
         Me.Txt_Disp05.InputCheckValue = 0
         Me.Txt_Disp05.Location = New System.Drawing.Point(94, 79)
@@ -183,7 +182,6 @@ Partial Class Form05
         '
         'Txt_Disp04
         '
-        Me.Txt_Disp04.Enabled = False
         Me.Txt_Disp04.Font = New System.Drawing.Font("MS UI Gothic", 10.0!)
         Me.Txt_Disp04.InputCheckValue = 5
         Me.Txt_Disp04.Location = New System.Drawing.Point(146, 50)

@@ -518,6 +518,8 @@ Public Class Form05
             Me.Txt_Disp04.Text = DgvRow.Cells(2).Value.ToString
             Me.Txt_Disp05.Text = DgvRow.Cells(5).Value.ToString
             Me.Txt_Disp06.Text = DgvRow.Cells(6).Value.ToString
+            Me.Txt_Disp07.Text = DgvRow.Cells(7).Value.ToString
+            Me.Txt_Disp08.Text = DgvRow.Cells(8).Value.ToString
 
             DgvRow = Nothing
 

@@ -63,6 +63,7 @@ Public Class MasterTests
         Assert.Equal({"0001"}, Column(1))
         prForm.Cbo_Disp02.SelectedIndex = 2
         prForm.DataGridView1.Rows(0).Selected = True
+        Assert.True(prForm.Txt_Disp04.Enabled AndAlso prForm.Txt_Disp05.Enabled)
         prForm.Cbo_Disp04.Text = "0002"
         prForm.Txt_Disp04.Text = "りそな銀行"
         prForm.Cbo_Disp03.Text = "0001"
@@ -73,13 +74,15 @@ Public Class MasterTests
         Assert.Equal({"0002", "りそな銀行", "0001", "都市銀行", "http://127.0.0.1/rate", "定期", Nothing, Nothing, "0"},
                      Sql("SELECT * FROM Q_MstGinko WHERE GINKOID = '0002'")(0).Select(Function(v) If(IsDBNull(v), Nothing, v)))
 
+        Sql("UPDATE T_MstGinko SET KEYWORD04 = 'kw4', KEYWORD05 = 'kw5' WHERE GINKOID = '0002'")
         prForm.Cbo_Disp02.SelectedIndex = 3
         prForm.DataGridView1.CurrentCell = prForm.DataGridView1.Rows(1).Cells(2)
-        Assert.Equal("りそな銀行", prForm.Txt_Disp04.Text)
+        Assert.True(prForm.Txt_Disp04.Enabled AndAlso prForm.Txt_Disp05.Enabled)
+        Assert.Equal({"りそな銀行", "kw4", "kw5"}, {prForm.Txt_Disp04.Text, prForm.Txt_Disp07.Text, prForm.Txt_Disp08.Text})
         prForm.Txt_Disp04.Text = "りそな"
         prForm.Txt_Disp05.Text = "http://127.0.0.1/new"
         Handler(prForm, "Btn_Enter01_Click")
-        Assert.Equal({"りそな", "http://127.0.0.1/new"}, Sql("SELECT GINKO, URL FROM T_MstGinko WHERE GINKOID = '0002'")(0))
+        Assert.Equal({"りそな", "http://127.0.0.1/new", "kw4", "kw5"}, Sql("SELECT GINKO, URL, KEYWORD04, KEYWORD05 FROM T_MstGinko WHERE GINKOID = '0002'")(0))
         Assert.Equal("ゆうちょ銀行", Scalar("SELECT GINKO FROM T_MstGinko WHERE GINKOID = '0001'"))
 
         Dim strLog As String = Path.Combine(Path.GetTempPath(), "IEXPLORE.log")
