@@ -76,13 +76,11 @@ Public Class Lib_PBMS
                 pObjForm.PpStrInputParam = pObjInputText.Text
                 pObjForm.PpObjInputData = pObjData
                 pObjForm.PpStrFormModeFlg = grcStrFormSerchFlg
-                ' The Tag is set before the dialog opens and is cleared below only when the form
-                ' leaves search mode, so the check above sees it on the next call.
+                ' The Tag is set while the dialog is open, so the check above stops a second
+                ' search then, and is cleared once it has closed.
                 pObjInputText.Tag = "1"
                 pObjForm.ShowDialog()
-                If pObjForm.PpStrFormModeFlg <> grcStrFormSerchFlg Then
-                    pObjInputText.Tag = ""
-                End If
+                pObjInputText.Tag = ""
 
                 ' OutputParam goes through ToString first, so a Nothing there throws and ends in
                 ' the log without touching the combo box.

@@ -212,6 +212,12 @@ Public Class PassbookTests
             Handler(prForm, "Txt_Disp02_LostFocus")
             Assert.Equal({"みずほ銀行"}, strListed)
             Assert.Equal("0002", prForm.Cbo_Disp02.Text)
+            ' the same box searches again
+            strListed.Clear()
+            prForm.Txt_Disp02.Text = "ゆ？"
+            Handler(prForm, "Txt_Disp02_LostFocus")
+            Assert.Equal({"ゆうちょ銀行"}, strListed)
+            Assert.Equal("0001", prForm.Cbo_Disp02.Text)
         End Using
     End Sub
 
