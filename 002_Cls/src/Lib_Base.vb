@@ -630,7 +630,7 @@ Partial Public Class Lib_Base
     ''' Returns the date for occurrence pIntWeekDay (1 = first) of the weekday picked by pIntWeekNum
     ''' (1 = Sunday … 7 = Saturday). If the first day of the month falls on a Wednesday, pIntWeekNum
     ''' = 5 and pIntWeekDay = 2 give 7 + (4 - 3) = 8 days later, the 9th. When the target weekday
-    ''' comes before the weekday of the 1st, the result falls in the previous month.
+    ''' comes before the weekday of the 1st, its first occurrence is in the following week.
     ''' </summary>
     Public Function Fnc_LB_GetWeekToDate(ByVal pIntYear As Integer, _
                                          ByVal pIntMonth As Integer, _
@@ -672,7 +672,8 @@ Partial Public Class Lib_Base
                     Exit Function
             End Select
 
-            If CInt(wDate.DayOfWeek) > 6 Then
+            ' A weekday earlier than the 1st's is first met in the following week.
+            If wAddValue < 0 Then
                 wChkWeekDay = wChkWeekDay + 1
             End If
 
@@ -726,6 +727,7 @@ Partial Public Class Lib_Base
                     If ps.HasExited Then
                         Fnc_LB_ProcessKill = True
                     End If
+                    ps.Dispose()
                 Next
             End If
         Catch ex As Exception
@@ -782,6 +784,9 @@ Partial Public Class Lib_Base
             End With
         Catch ex As Exception
             Call Sub_LF_LogOutPut(ex, "")
+        Finally
+            ' The Region keeps its own copy of the outline, so the path can go.
+            grafpath.Dispose()
         End Try
 
     End Sub

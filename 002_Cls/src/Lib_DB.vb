@@ -22,7 +22,7 @@ Partial Public Class Lib_DB
     '------------------------------------------------------------------------------------------
     Private Class prObjException_Para
         ''' <summary>
-        ''' Captured on failure, but only Success is read by the connect routine.
+        ''' Captured on failure; the connect routine logs it when asked to.
         ''' </summary>
         Public Exception As Exception               'Exception
         Public Success As Boolean                   'DBへのCONNECT 実行時戻り値
@@ -70,7 +70,11 @@ Partial Public Class Lib_DB
             ConnName = Fnc_LD_IsExistOleDbProvider()
 
             If Not String.IsNullOrEmpty(ConnName) Then
-                Fnc_LD_DbConnLD = Fnc_LD_OLEDB_GetXX(pObjDbConnPara, ConnName).Success
+                With Fnc_LD_OLEDB_GetXX(pObjDbConnPara, ConnName)
+                    Fnc_LD_DbConnLD = .Success
+                    ' With pBlnErrOut, a failed open is logged with its reason.
+                    If pBlnErrOut And Not .Success Then Sub_LF_LogOutPut(.Exception, .Exception.Message)
+                End With
 
                 ' The structure is stored as a copy, and Fnc_LD_Select uses this copy's
                 ' connection. The copy is stored even when opening failed, but only when a
@@ -397,7 +401,7 @@ OutOfLoop:
                 With COMMAND
                     ' Every statement shares one transaction, and it is committed only after the
                     ' last one succeeds. The first failure rolls back and skips the rest. An empty
-                    ' array runs nothing and returns False.
+                    ' array runs nothing, rolls back and returns False.
                     For IntIdx = 0 To UBound(pStrSQL)
                         'SQLを実行する
                         If Fnc_LD_DbExecute(pStrSQL(IntIdx), COMMAND) Then
@@ -410,6 +414,7 @@ OutOfLoop:
                             Exit For
                         End If
                     Next
+                    If UBound(pStrSQL) < 0 Then .Transaction.Rollback()
                 End With
             Catch ex As Exception
                 Sub_LF_LogOutPut(ex, pStrSQL(IntIdx))

@@ -204,6 +204,8 @@ Public Class Lib_File
         strExecutor = strExecutor & "**************************************************" & vbCrLf
 
         'ファイルオープン
+        ' The application's folder is made first when it is not there yet.
+        System.IO.Directory.CreateDirectory(Fnc_LF_GetAppDataPath())
         If grStrOutLogFileName = Nothing Then
 
             ' Append mode creates the file when it is missing; each call adds one block framed by

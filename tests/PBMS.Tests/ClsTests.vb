@@ -19,6 +19,16 @@ Public Class ClsTests
         Assert.Contains(prLib.Fnc_LM_Err("S002") & vbCrLf & "plain note", strLog)
         Assert.Contains("boom", strLog)
         Assert.Contains("SELECT 1", strLog)
+
+        ' an application whose folder is not there yet gets it made
+        Dim strNewFolder As String = AppData & "-new"
+        If Directory.Exists(strNewFolder) Then Directory.Delete(strNewFolder, True)
+        Try
+            Throw New InvalidOperationException("first")
+        Catch ex As Exception
+            Call New Lib_DB With {.grStrApricationName = "PBMS-new"}.Sub_LF_LogOutPut(ex, "SELECT 2")
+        End Try
+        Assert.Contains("SELECT 2", File.ReadAllText(Path.Combine(strNewFolder, "ERR_LOG.txt")))
     End Sub
 
     <Fact>
@@ -120,9 +130,10 @@ Public Class ClsTests
         Assert.Equal("03", prLib.Fnc_LB_GetYMD("20240305", Lib_Base.grDatePara.Month))
         Assert.Equal("05", prLib.Fnc_LB_GetYMD("2024/03/05", Lib_Base.grDatePara.Day))
         Assert.Equal("#13/45/2024#", prLib.Fnc_LB_GetYMD("20241345", Lib_Base.grDatePara.Day))
-        ' 2024-05-01 is a Wednesday: the second Thursday is the 9th, the first Sunday falls in April.
+        ' 2024-05-01 is a Wednesday: the second Thursday is the 9th, the first Sunday and Monday the 5th and 6th.
         Assert.Equal(New Date(2024, 5, 9), prLib.Fnc_LB_GetWeekToDate(2024, 5, 2, 5))
-        Assert.Equal(New Date(2024, 4, 28), prLib.Fnc_LB_GetWeekToDate(2024, 5, 1, 1))
+        Assert.Equal(New Date(2024, 5, 5), prLib.Fnc_LB_GetWeekToDate(2024, 5, 1, 1))
+        Assert.Equal(New Date(2024, 5, 6), prLib.Fnc_LB_GetWeekToDate(2024, 5, 1, 2))
         Assert.Equal(Date.MinValue, prLib.Fnc_LB_GetWeekToDate(2024, 5, 1, 8))
     End Sub
 
