@@ -464,9 +464,10 @@ Public Class Form03
                                         Cbo_Disp01,
                                         0)
 
+        ' The new id is picked in the reloaded list, which holds undeleted holders only.
         ' Reselecting also fires SelectedIndexChanged, which refills Txt_Disp01 from the reloaded
         ' master.
-        Cbo_Disp01.SelectedIndex = intKensu(0)
+        Cbo_Disp01.SelectedIndex = Cbo_Disp01.Items.IndexOf(Format(intKensu(2) + 1, "0000"))
 
 
     End Function
@@ -625,6 +626,8 @@ Public Class Form03
             Catch ex As Exception
                 prLib_PBMS.Sub_LF_LogOutPut(ex)
             Finally
+                ' A read that fails midway must not leave SelectionChanged silenced.
+                prBln_IvenntFlg = False
                 ''閉じる
                 If dr IsNot Nothing Then
                     ' Runs on success and failure alike, so the reader is always released.

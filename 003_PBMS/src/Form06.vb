@@ -241,8 +241,9 @@ Public Class Form06
         Try
 
             ' Sub_Insert only appends to W_DatPassBook, and the padding step counts every row in
-            ' that table, so the table must be empty before this call. Sub_Insert logs its own
-            ' exceptions, so this method continues even when that step failed.
+            ' that table, so rows an earlier print left behind are deleted first. Sub_Insert logs
+            ' its own exceptions, so this method continues even when that step failed.
+            Sub_Delete()
             Sub_Insert()
 
             '印刷データの有無確認

@@ -42,11 +42,11 @@ Public Class Form07
             ' Each bank gets up to five fetches, one per keyword, tagged "0001" to "0005" in
             ' keyword order.
             For lngRowCnt = 0 To UBound(stcTable)
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData03, "0001")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData04, "0002")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData05, "0003")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData06, "0004")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData07, "0005")
+                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData03, "0001")
+                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData04, "0002")
+                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData05, "0003")
+                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData06, "0004")
+                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData07, "0005")
             Next
         Catch ex As Exception
             prLib_PBMS.Sub_LF_LogOutPut(ex, "")
@@ -97,7 +97,7 @@ Public Class Form07
                 ' The array grows by one slot per row, so it stays Nothing when the query returns
                 ' no rows.
                 ReDim Preserve prGinko(lngRowCnt)
-                prGinko(lngRowCnt).StrData02 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("GINKOID"))
+                prGinko(lngRowCnt).StrData01 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("GINKOID"))
                 prGinko(lngRowCnt).StrData02 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("URL"))
                 prGinko(lngRowCnt).StrData03 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD01"))
                 prGinko(lngRowCnt).StrData04 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD02"))

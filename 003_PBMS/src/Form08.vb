@@ -120,7 +120,9 @@ Public Class Form08
             Lbl_GrafY02.Text = Lbl_Disp05.Text
 
             ' A fresh bitmap replaces the old image on every call, and prGraphics is rebound to
-            ' it.
+            ' it. The old ones are released first.
+            If prGraphics IsNot Nothing Then prGraphics.Dispose()
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = New Bitmap(PictureBox1.Width, PictureBox1.Height)
             prGraphics = Graphics.FromImage(PictureBox1.Image)
 
@@ -191,8 +193,8 @@ Public Class Form08
     ''' <remarks></remarks>
     Private Sub Btn_Enter01_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Enter01.Click
         Try
-            prGraphics.DrawLine(Pens.Red, 0, 0, -250, -100)
             Sub_GrafDrow()
+            prGraphics.DrawLine(Pens.Red, 0, 0, -250, -100)
             PictureBox1.Refresh()
 
         Catch ex As Exception

@@ -19,13 +19,13 @@ Public Class S_DatKinri
     Function Fnc_SQLCopyInsert(ByVal pStrDbName1 As String, ByVal pStrDbName2 As String) As String
         ' Builds an INSERT ... SELECT that copies every row of pStrDbName1 into pStrDbName2. Both
         ' names are pasted into the text as they are, so they must be plain table names. The
-        ' column list here and the SELECT list below must stay in the same order, and YOKINID is
-        ' in neither.
+        ' column list here and the SELECT list below must stay in the same order.
         Fnc_SQLCopyInsert = String.Empty
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "INSERT INTO " & pStrDbName2 & " ("
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   GINKOID,"                               '銀行 ID
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   YYYYMMDD,"                              '日付
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   KOUZAID,"                               '口座キー
+        Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   YOKINID,"                               '貯金種類のID
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   RIRITU,"                                '利率
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   SHIMEIID,"                              '名目
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   KOUZABANGO,"                            '口座番号
@@ -35,6 +35,7 @@ Public Class S_DatKinri
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   GINKOID,"                               '銀行 ID
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   YYYYMMDD,"                              '日付
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   KOUZAID,"                               '口座キー
+        Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   YOKINID,"                               '貯金種類のID
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   RIRITU,"                                '利率
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   SHIMEIID,"                              '名目
         Fnc_SQLCopyInsert = Fnc_SQLCopyInsert & "   KOUZABANGO,"                            '口座番号

@@ -77,9 +77,9 @@ Public Class S_DatPassBook
                     ' value that never equals LEFT(...,6).
                     tmpSQL = " AND    LEFT([YOKINYMD],6)   = " & Lib_DB.Fnc_LD_IsNull_SQL(pStrYYYY & pStrMM)
                     If Not (Lib_DB.Fnc_LB_IsNull(pStrDD.ToString)) Then
-                        ' Once a day is given, the match is on the whole YOKINYMD taken from the
-                        ' record, not on the year, month and day arguments.
-                        tmpSQL = " AND    YOKINYMD   = " & Lib_DB.Fnc_LD_IsNull_SQL(.YOKINYMD)
+                        ' Once a day is given, the match is on the whole YOKINYMD made of the
+                        ' year, month and day arguments.
+                        tmpSQL = " AND    YOKINYMD   = " & Lib_DB.Fnc_LD_IsNull_SQL(pStrYYYY & pStrMM & pStrDD)
                     End If
                 End If
                 strSQL &= tmpSQL

@@ -122,6 +122,7 @@ Public Class DbTests
         Assert.Equal(2, SelectCount(objLib, objWhere, "2024", "", ""))
         Assert.Equal(1, SelectCount(objLib, objWhere, "2024", "04", ""))
         Assert.Equal(1, SelectCount(objLib, objWhere, "2024", "03", "05"))
+        Assert.Equal(0, SelectCount(objLib, objWhere, "2024", "03", "06"))
         objWhere.SHIMEIID = "0002"
         Assert.Equal(1, SelectCount(objLib, objWhere, "", "", ""))
 

@@ -7,7 +7,7 @@ Public Class OptimiseTests
 
     Public Sub New()
         Sql("INSERT INTO T_DatPassBook (SHIMEIID, GINKOID, SAKUJYOFLG) VALUES ('0002', '0001', '0'), ('0001', '0002', '1'), ('0001', '0001', '0')")
-        Sql("INSERT INTO T_DatKinri (GINKOID, YYYYMMDD, SAKUJYOFLG) VALUES ('0001', '20240101', '1'), ('0002', '20230101', '0')")
+        Sql("INSERT INTO T_DatKinri (GINKOID, YYYYMMDD, YOKINID, SAKUJYOFLG) VALUES ('0001', '20240101', '0006', '1'), ('0002', '20230101', '0009', '0')")
         ' free pages that a compaction gives back
         Sql("CREATE TABLE Pad (x); INSERT INTO Pad VALUES (zeroblob(400000)); DROP TABLE Pad")
     End Sub
@@ -61,7 +61,7 @@ Public Class OptimiseTests
         Assert.Equal({"PMQ002", "A002"}, objLib.Shown)
         Assert.True(New FileInfo(DbPath).Length < lngBefore - 300000)
         Assert.Equal("1:0001,2:0002", Scalar("SELECT GROUP_CONCAT([INDEX] || ':' || SHIMEIID) FROM T_DatPassBook"))
-        Assert.Equal("0002", Scalar("SELECT GROUP_CONCAT(GINKOID) FROM T_DatKinri"))
+        Assert.Equal("0002:0009", Scalar("SELECT GROUP_CONCAT(GINKOID || ':' || YOKINID) FROM T_DatKinri"))
         Assert.Equal({"0", "0"}, {Scalar("SELECT COUNT(*) FROM T_DatPassBook_TEMP"), Scalar("SELECT COUNT(*) FROM T_DatKinri_TEMP")})
         Assert.Equal(2.0, objLib.Fnc_LD_GetRecodeCount(objLib.PpObjDbConnPara, "T_DatPassBook"))
         Assert.False(New TestLib().Fnc_LD_DbConnLD(New Cls.Lib_DB.grObjDbConn_Para With {.StrMdbName = "Bankdat.mdb"}))

@@ -86,6 +86,8 @@ Public Class PassbookTests
 
     <Fact>
     Public Sub RegisterAddsHolderPassbookAndRate()
+        ' a deleted holder stays in the master but not in the holder list
+        Sql("UPDATE T_MstShimei SET SAKUJYOFLG = '1' WHERE SHIMEIID = '0001'")
         Handler(prForm, "Mnu_Touroku_Set_Click")
         FillInputs("佐藤 一郎")
         prLib.Answers.Enqueue(MsgBoxResult.No)

@@ -88,7 +88,9 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintRunsPrintExeAndEmptiesTheTable()
-        Dim blnPrintRan As Boolean = False
+        ' a row left over from an earlier print that stopped short
+        Sql("INSERT INTO W_DatPassBook (SHIMEI) VALUES ('前回')")
+        Dim strPrinted As List(Of String) = Nothing
         Dim objKiller As Threading.Tasks.Task = Threading.Tasks.Task.Run(
             Sub()
                 For intWait As Integer = 1 To 300
@@ -96,7 +98,7 @@ Public Class PrintTests
                     For Each objProcess As Process In Process.GetProcesses()
                         Try
                             If Not File.ReadAllText("/proc/" & objProcess.Id & "/cmdline").Contains("Print.exe") Then Continue For
-                            blnPrintRan = Sql("SELECT COUNT(*) FROM W_DatPassBook")(0)(0).Equals(7L)
+                            strPrinted = Printed()
                             Threading.Thread.Sleep(2000)
                             objProcess.Kill()
                             Exit Sub
@@ -108,7 +110,8 @@ Public Class PrintTests
             End Sub)
         Handler(prForm, "Btn_Enter01_Click")
         objKiller.Wait()
-        Assert.True(blnPrintRan)
+        Assert.Equal(7, strPrinted.Count)
+        Assert.StartsWith("山田太郎|", strPrinted(0))
         Assert.Empty(Printed())
         Assert.Empty(prLib.Shown)
 
