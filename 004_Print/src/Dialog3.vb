@@ -91,7 +91,8 @@ Public Class Dialog3
             Call prLib_DB.Sub_LF_LogOutPut(ex, "")
 
         Finally
-            objDataReader_.Dispose()
+            ' The reader is Nothing when the select itself failed.
+            If objDataReader_ IsNot Nothing Then objDataReader_.Dispose()
             objDataReader_ = Nothing
 
         End Try

@@ -84,6 +84,15 @@ Public Class PrintTests
                           "|||||||||"}, strRows.Take(4))
             Assert.Equal(7, strRows.Count)
         End Using
+
+        ' a database that does not open gives an empty preview
+        Dim objNone As New Cls.Lib_DB With {.grStrApricationName = "PBMS"}
+        objNone.Fnc_LD_DbConnLD(New Cls.Lib_DB.grObjDbConn_Para With {.StrMdbName = "None.mdb"})
+        Using objPreview As New Print.Dialog3
+            objPreview.frLib_DB(objNone)
+            objPreview.Show()
+            Assert.Equal(0, DirectCast(objPreview.ReportViewer1.Surface, DataGridView).Rows.Count)
+        End Using
     End Sub
 
     <Fact>
