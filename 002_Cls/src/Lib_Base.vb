@@ -132,17 +132,17 @@ Partial Public Class Lib_Base
         '***************************
         '*制御記号削除
         '***************************
-        Dim ObjValue As String = ""
+        Dim StrValue As String = ""
         Try
             ' Only Tab and CR are removed, so CRLF becomes LF. Nothing input is logged and returns
             ' "".
-            ObjValue = Replace(pObjValue.ToString, vbTab, "")  'タブ記号   
-            ObjValue = Replace(CStr(ObjValue), vbCr, "")        'キャリッジリターン(Chr(13))
+            StrValue = Replace(pObjValue.ToString, vbTab, "")  'タブ記号   
+            StrValue = Replace(StrValue, vbCr, "")        'キャリッジリターン(Chr(13))
 
         Catch ex As Exception
             Call Sub_LF_LogOutPut(ex, "")
         End Try
-        Return ObjValue
+        Return StrValue
 
     End Function
     Public Function Fnc_LB_GetYMD(ByVal pDteValue As Object, ByVal pEnmValue As grDatePara) As String
@@ -653,7 +653,7 @@ Partial Public Class Lib_Base
             wDate = DateTime.Parse(DateValue(pIntYear & "/" & pIntMonth & "/01").ToString)
 
             ' For any pIntWeekNum outside 1-7, the function returns the default Date value.
-            Select Case CInt(pIntWeekNum)
+            Select Case pIntWeekNum
                 Case 1
                     wAddValue = 0 - CInt(wDate.DayOfWeek)
                 Case 2
@@ -681,7 +681,7 @@ Partial Public Class Lib_Base
             ' matching weekday.
             wAddValue = (wChkWeekDay - 1) * 7 + wAddValue
 
-            Fnc_LB_GetWeekToDate = wDate.AddDays(CDbl(wAddValue))
+            Fnc_LB_GetWeekToDate = wDate.AddDays(wAddValue)
 
         Catch ex As Exception
             Call Sub_LF_LogOutPut(ex, "")
@@ -937,7 +937,7 @@ Partial Public Class Lib_Base
             ' In mode 0, any character wider than one UTF-8 byte is rejected. The Case Else mode
             ' leaves such characters allowed.
             Select Case pIntNumChekFlg
-                Case 0
+                Case grKeyPress.KEY_PRESS_HALF_ASCII
                     If e.KeyChar = Chr(8) Then
                         e.Handled = False
                     Else
@@ -963,7 +963,7 @@ Partial Public Class Lib_Base
                     End If
                     Exit Sub
 
-                Case 1
+                Case grKeyPress.KEY_PRESS_NUM
                     '数値のみ
                     If e.KeyChar = Chr(8) Then
                         e.Handled = False
@@ -1066,9 +1066,7 @@ Partial Public Class Lib_Base
         '***************************
         Fnc_LB_IsHalf = False
         Try
-            Dim ptsi As Integer
-            ptsi = System.Text.Encoding.UTF8.GetByteCount(pStrSrc)
-            If ptsi = 1 Then      ' 半角
+            If System.Text.Encoding.UTF8.GetByteCount(pStrSrc) = 1 Then      ' 半角
                 Return True
             Else         ' 全角
                 Return False

@@ -70,7 +70,7 @@ Partial Public Class Lib_DB
             ConnName = Fnc_LD_IsExistOleDbProvider()
 
             If Not String.IsNullOrEmpty(ConnName) Then
-                With Fnc_LD_OLEDB_GetXX(pObjDbConnPara, ConnName)
+                With Fnc_LD_OLEDB_Open(pObjDbConnPara, ConnName)
                     Fnc_LD_DbConnLD = .Success
                     ' With pBlnErrOut, a failed open is logged with its reason.
                     If pBlnErrOut And Not .Success Then Sub_LF_LogOutPut(.Exception, .Exception.Message)
@@ -94,11 +94,11 @@ Partial Public Class Lib_DB
     'pStrConName(in)接続名称
     ' 機能説明 : OleDb接続を行う
     '------------------------------------------------------------------------------------------
-    Private Function Fnc_LD_OLEDB_GetXX(ByRef pObjDbConnPara As grObjDbConn_Para, pStrConName As String) As prObjException_Para
+    Private Function Fnc_LD_OLEDB_Open(ByRef pObjDbConnPara As grObjDbConn_Para, pStrConName As String) As prObjException_Para
         '返り値 
-        Fnc_LD_OLEDB_GetXX = New prObjException_Para
+        Fnc_LD_OLEDB_Open = New prObjException_Para
         Try
-            Fnc_LD_OLEDB_GetXX.Success = True
+            Fnc_LD_OLEDB_Open.Success = True
 
             ' Only Nothing leaves the password key out of the connection string.
             If pObjDbConnPara.StrMdbPassword Is Nothing Then
@@ -114,8 +114,8 @@ Partial Public Class Lib_DB
             pObjDbConnPara.OleNameVersion = pStrConName
 
         Catch ex As Exception
-            Fnc_LD_OLEDB_GetXX.Exception = ex
-            Fnc_LD_OLEDB_GetXX.Success = False
+            Fnc_LD_OLEDB_Open.Exception = ex
+            Fnc_LD_OLEDB_Open.Success = False
         End Try
 
     End Function
@@ -645,7 +645,7 @@ OutOfLoop:
             PrcDbOpt.WaitForExit()
 
             ' Success means the exit code equals 0.
-            If 0.Equals(PrcDbOpt.ExitCode.CompareTo(0)) Then
+            If PrcDbOpt.ExitCode = 0 Then
                 Fnc_LD_DbOptimiz = True
             Else
                 Fnc_LD_DbOptimiz = False

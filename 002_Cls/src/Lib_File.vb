@@ -245,14 +245,10 @@ Public Class Lib_File
 
         Try
 
-            'ファイル内容作成
-            Dim strExecutor As String = String.Empty
-            strExecutor = strExecutor & pStrData
-
             'ファイルオープン
             FileOpen(intFilehandle, pStrFilePass & "\" & pStrFileName, OpenMode.Append)
 
-            PrintLine(intFilehandle, strExecutor)
+            PrintLine(intFilehandle, pStrData)
 
             'ファイルクローズ
             FileClose(intFilehandle)
