@@ -81,7 +81,7 @@ Partial Class Form02
         Me.Txt_Disp01.BackColor = System.Drawing.SystemColors.ScrollBar
         Me.Txt_Disp01.Enabled = False
         Me.Txt_Disp01.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Txt_Disp01.InputCheckValue = 0
+        Me.Txt_Disp01.InputCheckValue = Cls.Lib_Base.grKeyPress.KEY_PRESS_HALF_ASCII
         Me.Txt_Disp01.Location = New System.Drawing.Point(109, 86)
         Me.Txt_Disp01.MaxLength = 20
         Me.Txt_Disp01.Name = "Txt_Disp01"
@@ -91,7 +91,7 @@ Partial Class Form02
         'Txt_Disp02
         '
         Me.Txt_Disp02.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Txt_Disp02.InputCheckValue = 0
+        Me.Txt_Disp02.InputCheckValue = Cls.Lib_Base.grKeyPress.KEY_PRESS_HALF_ASCII
         Me.Txt_Disp02.Location = New System.Drawing.Point(109, 116)
         Me.Txt_Disp02.MaxLength = 20
         Me.Txt_Disp02.Name = "Txt_Disp02"

@@ -37,7 +37,7 @@ Public Class Form04
     End Property
 
     ''' <summary>
-    ''' "A" selects maturity mode, and any other value selects master mode.
+    ''' Lib_PBMS.grcStrFormMankiFlg ("A") selects maturity mode, and any other value selects master mode.
     ''' </summary>
     Private prStrFormModeFlg As String
 
@@ -60,7 +60,7 @@ Public Class Form04
         ' InitializeComponent() 呼び出しの後で初期化を追加してください。
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form04_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             ' Input is made full-width so that it matches the data in InStr, and any full-width
@@ -69,7 +69,7 @@ Public Class Form04
 
             With Me.DataGridView1
 
-                If prStrFormModeFlg = "A" Then
+                If prStrFormModeFlg = Lib_PBMS.grcStrFormMankiFlg Then
                     Me.Text = "満期データ検索"
 
                     Me.Lbl_Message01.Text = prLib_PBMS.Fnc_LM_Err("PMM003")
@@ -145,7 +145,7 @@ Public Class Form04
         Try
 
             ' In maturity mode, double-clicking neither returns a value nor closes the form.
-            If prStrFormModeFlg = "A" Then
+            If prStrFormModeFlg = Lib_PBMS.grcStrFormMankiFlg Then
                 'OK,cancel入力
                 Return
             End If
@@ -175,7 +175,7 @@ Public Class Form04
                 ' For example, a form 642 wide and 460 high gives a grid 619 wide and 298 high.
                 .SetBounds(5, 80, Me.Width - 442 + 419, Me.Height - 360 + 198)
 
-                If prStrFormModeFlg = "A" Then
+                If prStrFormModeFlg = Lib_PBMS.grcStrFormMankiFlg Then
                     .Columns(3).Width = 567 - 293 + (Me.Width - 442)
                 Else
                     .Columns(0).Width = 600 - 43 + (Me.Width - 442)

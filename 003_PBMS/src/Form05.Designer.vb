@@ -174,7 +174,7 @@ Partial Class Form05
         'Txt_Disp05
         '
         Me.Txt_Disp05.Font = New System.Drawing.Font("MS UI Gothic", 10.0!)
-        Me.Txt_Disp05.InputCheckValue = 0
+        Me.Txt_Disp05.InputCheckValue = Cls.Lib_Base.grKeyPress.KEY_PRESS_HALF_ASCII
         Me.Txt_Disp05.Location = New System.Drawing.Point(94, 79)
         Me.Txt_Disp05.Name = "Txt_Disp05"
         Me.Txt_Disp05.Size = New System.Drawing.Size(173, 21)
@@ -183,7 +183,7 @@ Partial Class Form05
         'Txt_Disp04
         '
         Me.Txt_Disp04.Font = New System.Drawing.Font("MS UI Gothic", 10.0!)
-        Me.Txt_Disp04.InputCheckValue = 5
+        Me.Txt_Disp04.InputCheckValue = Cls.Lib_Base.grKeyPress.KEY_PRESS_ALL_STR
         Me.Txt_Disp04.Location = New System.Drawing.Point(146, 50)
         Me.Txt_Disp04.Name = "Txt_Disp04"
         Me.Txt_Disp04.Size = New System.Drawing.Size(121, 21)
@@ -193,7 +193,7 @@ Partial Class Form05
         '
         Me.Txt_Disp03.Enabled = False
         Me.Txt_Disp03.Font = New System.Drawing.Font("MS UI Gothic", 10.0!)
-        Me.Txt_Disp03.InputCheckValue = 5
+        Me.Txt_Disp03.InputCheckValue = Cls.Lib_Base.grKeyPress.KEY_PRESS_ALL_STR
         Me.Txt_Disp03.Location = New System.Drawing.Point(146, 21)
         Me.Txt_Disp03.Name = "Txt_Disp03"
         Me.Txt_Disp03.Size = New System.Drawing.Size(121, 21)
@@ -328,7 +328,7 @@ Partial Class Form05
         '
         Me.Txt_Disp01.Enabled = False
         Me.Txt_Disp01.Font = New System.Drawing.Font("MS UI Gothic", 10.0!)
-        Me.Txt_Disp01.InputCheckValue = 5
+        Me.Txt_Disp01.InputCheckValue = Cls.Lib_Base.grKeyPress.KEY_PRESS_ALL_STR
         Me.Txt_Disp01.Location = New System.Drawing.Point(171, 63)
         Me.Txt_Disp01.Name = "Txt_Disp01"
         Me.Txt_Disp01.Size = New System.Drawing.Size(121, 21)

@@ -20,7 +20,7 @@ Public Class Form05
     ''' ---------------------------------------------------------------------
     Friend Sub frLib_DB(ByVal objValue As Lib_PBMS)
 
-        ' Must be called before the form loads, since Form03_Load uses prLib_PBMS at once.
+        ' Must be called before the form loads, since Form05_Load uses prLib_PBMS at once.
         prLib_PBMS = objValue
 
     End Sub
@@ -58,7 +58,7 @@ Public Class Form05
     ''' <remarks>
     ''' </remarks>
     ''' ------------------------------------------------------
-    Private Sub Form03_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form05_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim StrSQL As String
 
         Me.ContextMenu = ContextMenu1
@@ -436,7 +436,7 @@ Public Class Form05
     ''' <remarks>
     ''' </remarks>
     ''' ------------------------------------------------------
-    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
 
         ' URLs open only in register and update modes. There the check column is hidden and
         ' Cells(5) is the same field Sub_GetGrvToInputBox puts in the URL box.

@@ -31,7 +31,7 @@ Public Class Form07
 
     Private Sub Form07_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            Dim lngRowCnt As Integer = 0
+            Dim intRowCnt As Integer = 0
             Dim stcTable() As prStcValue2 = Nothing
             Sub_GetRirituUrl(stcTable)
             ' Nothing means no row was read, either because the query was empty or because it
@@ -41,12 +41,12 @@ Public Class Form07
             End If
             ' Each bank gets up to five fetches, one per keyword, tagged "0001" to "0005" in
             ' keyword order.
-            For lngRowCnt = 0 To UBound(stcTable)
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData03, "0001")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData04, "0002")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData05, "0003")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData06, "0004")
-                Sub_GetUrlReader(stcTable(lngRowCnt).StrData01, stcTable(lngRowCnt).StrData02, stcTable(lngRowCnt).StrData07, "0005")
+            For intRowCnt = 0 To UBound(stcTable)
+                Sub_GetUrlReader(stcTable(intRowCnt).StrData01, stcTable(intRowCnt).StrData02, stcTable(intRowCnt).StrData03, "0001")
+                Sub_GetUrlReader(stcTable(intRowCnt).StrData01, stcTable(intRowCnt).StrData02, stcTable(intRowCnt).StrData04, "0002")
+                Sub_GetUrlReader(stcTable(intRowCnt).StrData01, stcTable(intRowCnt).StrData02, stcTable(intRowCnt).StrData05, "0003")
+                Sub_GetUrlReader(stcTable(intRowCnt).StrData01, stcTable(intRowCnt).StrData02, stcTable(intRowCnt).StrData06, "0004")
+                Sub_GetUrlReader(stcTable(intRowCnt).StrData01, stcTable(intRowCnt).StrData02, stcTable(intRowCnt).StrData07, "0005")
             Next
         Catch ex As Exception
             prLib_PBMS.Sub_LF_LogOutPut(ex, "")
@@ -90,21 +90,21 @@ Public Class Form07
     Private Sub Sub_GetRirituUrl(ByRef prGinko() As prStcValue2)
         Dim rdReader As OleDb.OleDbDataReader = Nothing
         Try
-            Dim lngRowCnt As Integer = 0
+            Dim intRowCnt As Integer = 0
             ' Banks with no URL are left out, and GINKOID order sets the order of the fetches.
             rdReader = prLib_PBMS.Fnc_LD_Select("SELECT * FROM T_MstGinko WHERE URL IS NOT NULL ORDER BY GINKOID")
             While (rdReader.Read())
                 ' The array grows by one slot per row, so it stays Nothing when the query returns
                 ' no rows.
-                ReDim Preserve prGinko(lngRowCnt)
-                prGinko(lngRowCnt).StrData01 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("GINKOID"))
-                prGinko(lngRowCnt).StrData02 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("URL"))
-                prGinko(lngRowCnt).StrData03 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD01"))
-                prGinko(lngRowCnt).StrData04 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD02"))
-                prGinko(lngRowCnt).StrData05 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD03"))
-                prGinko(lngRowCnt).StrData06 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD04"))
-                prGinko(lngRowCnt).StrData07 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD05"))
-                lngRowCnt += 1
+                ReDim Preserve prGinko(intRowCnt)
+                prGinko(intRowCnt).StrData01 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("GINKOID"))
+                prGinko(intRowCnt).StrData02 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("URL"))
+                prGinko(intRowCnt).StrData03 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD01"))
+                prGinko(intRowCnt).StrData04 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD02"))
+                prGinko(intRowCnt).StrData05 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD03"))
+                prGinko(intRowCnt).StrData06 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD04"))
+                prGinko(intRowCnt).StrData07 = prLib_PBMS.Fnc_LD_NullToStrSQL(rdReader("KEYWORD05"))
+                intRowCnt += 1
             End While
             rdReader.Close()
         Catch ex As Exception

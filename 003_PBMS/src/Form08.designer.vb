@@ -293,7 +293,7 @@ Partial Class Form08
         'Txt_Disp03
         '
         Me.Txt_Disp03.Enabled = False
-        Me.Txt_Disp03.InputCheckValue = 5
+        Me.Txt_Disp03.InputCheckValue = Cls.Lib_Base.grKeyPress.KEY_PRESS_ALL_STR
         Me.Txt_Disp03.Location = New System.Drawing.Point(166, 376)
         Me.Txt_Disp03.Name = "Txt_Disp03"
         Me.Txt_Disp03.Size = New System.Drawing.Size(150, 19)

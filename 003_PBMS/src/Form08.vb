@@ -38,14 +38,14 @@ Public Class Form08
     End Sub
 #End Region
 
-#Region "Form06_Load時の処理"
+#Region "Form08_Load時の処理"
     ''' <summary>
-    ''' Form06_Load時の処理
+    ''' Form08_Load時の処理
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Form06_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Form08_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' Any failure here is logged and the rest of the load, including the first drawing, is
         ' skipped.
@@ -85,9 +85,9 @@ Public Class Form08
 
             ' StrData03 holds a one-character unit prefix followed by the term, so Mid from
             ' position 2 drops the prefix: "M6" gives 6, and any other prefix is read as years.
-            Dim intNen As Double = CDbl(Mid(prYokin(Cbo_Disp03.SelectedIndex).StrData03, 2))
+            Dim dblNen As Double = CDbl(Mid(prYokin(Cbo_Disp03.SelectedIndex).StrData03, 2))
             Dim intGaku As Integer
-            Dim print As Integer
+            Dim intRishi As Integer
             '縦軸
             'Y軸単位を決める
             Lbl_GrafY01.Text = Format(CInt(InputParam(prYokinPara.KINGAKU)), "###,###,###,##0")
@@ -95,25 +95,25 @@ Public Class Form08
             '横軸
             'X軸単位を決める
             If (Strings.Left(prYokin(Cbo_Disp03.SelectedIndex).StrData03, 1) = "M") Then
-                Lbl_GrafX02.Text = intNen.ToString & "ヶ月"
+                Lbl_GrafX02.Text = dblNen.ToString & "ヶ月"
                 ' The formulas take years, so a month term is turned into a fraction of a year: 6
                 ' months gives 0.5.
-                intNen = intNen / 12
+                dblNen = dblNen / 12
             Else
-                Lbl_GrafX02.Text = intNen.ToString & "年"
+                Lbl_GrafX02.Text = dblNen.ToString & "年"
             End If
 
             ' Only the code "0001" selects simple interest; any other text, including empty or
             ' unmatched input, goes to the compound formula.
             If "0001".Equals(Cbo_Disp02.Text) Then
-                print = Fnc_Tanri(InputParam(prYokinPara.KINGAKU), Txt_Disp01.TxtPoint.Text, intNen)
+                intRishi = Fnc_Tanri(InputParam(prYokinPara.KINGAKU), Txt_Disp01.TxtPoint.Text, dblNen)
             Else
-                print = Fnc_Fukuri(InputParam(prYokinPara.KINGAKU), Txt_Disp01.TxtPoint.Text, intNen)
+                intRishi = Fnc_Fukuri(InputParam(prYokinPara.KINGAKU), Txt_Disp01.TxtPoint.Text, dblNen)
             End If
 
             ' Tax applies to the interest only, not the principal. With 1,000,000, interest 20,000
             ' and tax 20, the result is 1,000,000 + (20,000 - 4,000) = 1,016,000.
-            intGaku = CInt(InputParam(prYokinPara.KINGAKU)) + (print - CInt(print * CDbl(Txt_Disp04.TxtPoint.Text) / 100))
+            intGaku = CInt(InputParam(prYokinPara.KINGAKU)) + (intRishi - CInt(intRishi * CDbl(Txt_Disp04.TxtPoint.Text) / 100))
             Lbl_Disp05.Text = Format(intGaku, "###,###,###,##0")
 
             ' The top Y label shows the after-tax total and the bottom one the principal.
@@ -210,7 +210,7 @@ Public Class Form08
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Cbo_Disp01_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_Disp02.SelectedIndexChanged
+    Private Sub Cbo_Disp02_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_Disp02.SelectedIndexChanged
         Try
 
             Txt_Disp02.Text = prFukri(Cbo_Disp02.SelectedIndex).StrData02 'Set Message
@@ -246,7 +246,7 @@ Public Class Form08
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Cbo_Disp01_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_Disp02.LostFocus
+    Private Sub Cbo_Disp02_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_Disp02.LostFocus
 
         Try
             Dim cntRow As Integer
@@ -297,23 +297,23 @@ Public Class Form08
     End Sub
 #End Region
 
-#Region "Txt_Disp01_LostFocus"
+#Region "Txt_Disp02_LostFocus"
     ''' <summary>
     ''' テキストボックスからフォーカスアウト時の検索処理
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Txt_Disp01_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Txt_Disp02.LostFocus
+    Private Sub Txt_Disp02_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Txt_Disp02.LostFocus
 
         Try
-            Dim SetFukri As New Form04
+            Dim frmForm04 As New Form04
 
-            SetFukri.frLib_DB(prLib_PBMS)
-            prLib_PBMS.Sub_LB_GetSerchData(Txt_Disp02, Cbo_Disp02, SetFukri, prFukri)
+            frmForm04.frLib_DB(prLib_PBMS)
+            prLib_PBMS.Sub_LB_GetSerchData(Txt_Disp02, Cbo_Disp02, frmForm04, prFukri)
 
             ' The search form is only a helper for this lookup and is released right after.
-            SetFukri.Dispose()
+            frmForm04.Dispose()
 
         Catch ex As Exception
             Call prLib_PBMS.Sub_LF_LogOutPut(ex, "")
@@ -328,7 +328,7 @@ Public Class Form08
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Cbo_Disp01_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Cbo_Disp02.KeyPress
+    Private Sub Cbo_Disp02_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Cbo_Disp02.KeyPress
 
         Try
             prLib_PBMS.Sub_LB_CboNum_KeyPress(e)

@@ -44,7 +44,7 @@ Module Mdl_Main
                 MsgBox(prLib_PBMS.Fnc_LM_Err("A006"))
             Else
                 'パスワードiniファイル更新 
-                If "".Equals(Dir(prLib_PBMS.Fnc_LF_GetPrivateProfileString("DB", "DBPass", "", prLib_PBMS.Fnc_LF_GetAppDataPath(False) & grCIniName).ToString(), FileAttribute.Normal)) Then 'ファイルの有無確認処理
+                If "".Equals(Dir(prLib_PBMS.Fnc_LF_GetPrivateProfileString("DB", "DBPass", "", prLib_PBMS.Fnc_LF_GetAppDataPath(False) & grCIniName), FileAttribute.Normal)) Then 'ファイルの有無確認処理
                     ' A DBPass that names no existing file is reset to the default path. If that
                     ' write fails, the whole file is rewritten with the defaults.
                     If prLib_PBMS.Fnc_LF_WritePrivateProfileString("DB", "DBPass", prLib_PBMS.Fnc_LF_GetAppDataPath(False) & "\" & prLib_PBMS.PpObjDbConnPara.StrMdbName, prLib_PBMS.Fnc_LF_GetAppDataPath(False) & grCIniName) = False Then 'PASSS情報書込処理
@@ -52,9 +52,9 @@ Module Mdl_Main
                     End If
                 End If
                 'パスワードの有無判定処理
-                objForm.PpStrPasswordFlg = prLib_PBMS.Fnc_LF_GetPrivateProfileString("DB", "Password", "", prLib_PBMS.Fnc_LF_GetAppDataPath(False) & grCIniName).ToString()
+                objForm.PpStrPasswordFlg = prLib_PBMS.Fnc_LF_GetPrivateProfileString("DB", "Password", "", prLib_PBMS.Fnc_LF_GetAppDataPath(False) & grCIniName)
                 'POPUPの有無判定
-                objForm.PpStrPopUpFlg = prLib_PBMS.Fnc_LF_GetPrivateProfileString("DB", "Popup", "", prLib_PBMS.Fnc_LF_GetAppDataPath(False) & grCIniName).ToString()
+                objForm.PpStrPopUpFlg = prLib_PBMS.Fnc_LF_GetPrivateProfileString("DB", "Popup", "", prLib_PBMS.Fnc_LF_GetAppDataPath(False) & grCIniName)
                 ' Ordinal, case-sensitive match: only exactly "ON" shows the password form.
                 If grCStrChekOn.Equals(objForm.PpStrPasswordFlg) Then                                               '承認仕様判定が「ON」の場合
                     If Fnc_SetForm() = 1 Then Exit Sub                                                               'パスワード入力画面の設定処理

@@ -88,7 +88,7 @@ Public Class MasterTests
         Dim strLog As String = Path.Combine(Path.GetTempPath(), "IEXPLORE.log")
         File.Delete(strLog)
         prForm.DataGridView1.CurrentCell = prForm.DataGridView1.Rows(1).Cells(5)
-        Handler(prForm, "DataGridView1_CellContentDoubleClick", New DataGridViewCellEventArgs(5, 1))
+        Handler(prForm, "DataGridView1_CellDoubleClick", New DataGridViewCellEventArgs(5, 1))
         For intWait As Integer = 1 To 100
             If File.Exists(strLog) Then Exit For
             Threading.Thread.Sleep(100)
