@@ -2,7 +2,7 @@ Imports Cls
 Imports Microsoft.Office.Interop.Access.Dao
 Module Mdl_Main
 
-    Dim prLib_File As New Lib_DB
+    Dim prLib_DB As New Lib_DB
     Dim prStrProcName As String
     Public grObjCalendarIndex As Array
 
@@ -22,19 +22,19 @@ Module Mdl_Main
             If CmdArgs.Length > 0 Then
                 For Each vStrKeyName In CmdArgs
                     If vStrKeyName = "" Or InStr(vStrKeyName, "|") = 0 Then
-                        prLib_File.Sub_LF_LogOutPut(Nothing, vStrKeyName & " :Nothing DBName or Pass Command")
+                        prLib_DB.Sub_LF_LogOutPut(Nothing, vStrKeyName & " :Nothing DBName or Pass Command")
                         Exit Sub
                     End If
                 Next
             Else
-                prLib_File.Sub_LF_LogOutPut(Nothing, vStrKeyName & " :Nothing DBName And Pass Command")
+                prLib_DB.Sub_LF_LogOutPut(Nothing, vStrKeyName & " :Nothing DBName And Pass Command")
                 Exit Sub
             End If
 
             ' After the loop vStrKeyName holds the last argument, so only that one is used. It
             ' must be "app|db|password" with all three fields, e.g. "App|data.mdb|". With fewer
             ' fields, index 2 throws and the exception is logged.
-            prLib_File.grStrApricationName = Split(vStrKeyName, "|")(0)
+            prLib_DB.grStrApricationName = Split(vStrKeyName, "|")(0)
 
             vObjDbConnParameter.StrMdbName = Split(vStrKeyName, "|")(1)
 
@@ -51,9 +51,9 @@ Module Mdl_Main
             Else
                 '------------------ ↓↓↓事前クリア処理↓↓↓ -----------------------------------'
 
-                prLib_File.Fnc_LD_DbConnLD(vObjDbConnParameter, True)
+                prLib_DB.Fnc_LD_DbConnLD(vObjDbConnParameter, True)
 
-                prLib_File.Fnc_LD_DbConnDispose(vObjDbConnParameter)
+                prLib_DB.Fnc_LD_DbConnDispose(vObjDbConnParameter)
 
 
                 ' Pauses one second after disposing the connection before compacting.
@@ -64,7 +64,7 @@ Module Mdl_Main
             End If
 
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         Finally
             ' Any early Exit Sub, exception or failed compaction leaves this False, which gives
             ' exit code 100.
@@ -88,7 +88,7 @@ Module Mdl_Main
             Dim vStrNewDbStr As String
 
 
-            vStrAppPath = prLib_File.Fnc_LF_GetAppDataPath(False)
+            vStrAppPath = prLib_DB.Fnc_LF_GetAppDataPath(False)
 
             vStrOldDbName = vStrAppPath & "\" & pObjDbConnPara.StrMdbName
             vStrNewDbName = vStrAppPath & "\" & "Optimize" & ".mdb"
@@ -123,7 +123,7 @@ Module Mdl_Main
             End If
 
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         End Try
 
 
@@ -141,7 +141,7 @@ Module Mdl_Main
 
             Fnc_LD_DbOptimize32 = True
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         Finally
             ' The COM engine is released here, before the caller deletes and renames the files.
             If vObjJet IsNot Nothing Then
@@ -167,7 +167,7 @@ Module Mdl_Main
 
             Fnc_LD_DbOptimize64 = True
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         Finally
             If dbEngine64 IsNot Nothing Then
                 If Runtime.InteropServices.Marshal.IsComObject(dbEngine64) = True Then
