@@ -154,7 +154,7 @@ Public Class Lib_PBMS
                 End If
             End If
             '貯金データの移動
-            If (pIntDelFlg = 0 And Sub_DbOptimiz_Delete) Or pIntDelFlg <> 0 Then
+            If Sub_DbOptimiz_Delete Or pIntDelFlg <> 0 Then
                 ' The copy appends and does not empty the TEMP table first. Only
                 ' Sub_DbOptimiz_Insert clears it afterwards.
                 Sub_DbOptimiz_Delete = Fnc_LD_DbExecute(objT_DatPassBook.Fnc_SQLCopyInsert("T_DatPassBook", "T_DatPassBook_TEMP"), pOleCmd)
